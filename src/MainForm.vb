@@ -72,7 +72,7 @@ Public Class MainForm
         Dim treg As String
         tdate = CheckDateFile(treg)
         tregval = treg
-        If CheckReg(treg) = False Then
+        If CheckReg(treg) = True Then
             CheckRegdat = "Registered"
             Exit Function
         End If

@@ -41,11 +41,11 @@ Module Module1
     Public Function apppath() As String
         Dim xpath As String
         Dim tpath As String
-        ' CodeBase is the path of the running executable. The result ends in a backslash so a file
-        ' name can be appended directly, as in apppath() & "scores".
-        xpath = System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase
+        ' Location is the plain path of the running executable. The result ends in the platform's
+        ' directory separator so a file name can be appended directly, as in apppath() & "scores".
+        xpath = System.Reflection.Assembly.GetExecutingAssembly.Location
         tpath = System.IO.Path.GetDirectoryName(xpath)
-        apppath = tpath & "\"
+        apppath = tpath & System.IO.Path.DirectorySeparatorChar
     End Function
     ''' <summary>
     ''' Starts iexplore.exe with tpath as its command line.
@@ -59,6 +59,7 @@ Module Module1
     ''' Passed by reference, so CreateProcess fills these four fields in declared order; they must
     ''' stay Integer and in this order.
     ''' </summary>
+    <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential)> _
     Class ProcessInfo
         Public Process As Integer
         Public Thread As Integer
@@ -139,15 +140,16 @@ Module Module1
 
     End Sub
     ''' <summary>
-    ''' Returns dat up to and including the last backslash, so "\Games\a.gam" gives "\Games\".
-    ''' Without a backslash the loop falls through to the label and returns "".
+    ''' Returns dat up to and including the last backslash or slash, so "\Games\a.gam" gives
+    ''' "\Games\" and "/Games/a.gam" gives "/Games/". Without either the loop falls through to the
+    ''' label and returns "".
     ''' </summary>
     Public Function getdir(ByVal dat As String) As String
         Dim tmp As Integer = Len(dat)
         Dim x As Integer
         On Error GoTo maderror
         For x = tmp To 1 Step -1
-            If Mid$(dat, x, 1) = "\" Then
+            If Mid$(dat, x, 1) = "\" Or Mid$(dat, x, 1) = "/" Then
                 getdir = Mid$(dat, 1, x)
                 Exit Function
             End If
@@ -156,15 +158,15 @@ maderror:
         getdir = ""
     End Function
     ''' <summary>
-    ''' Returns up to 999 characters after the last backslash, so "\Games\a.gam" gives "a.gam".
-    ''' Without a backslash it returns "", not dat.
+    ''' Returns up to 999 characters after the last backslash or slash, so "\Games\a.gam" and
+    ''' "/Games/a.gam" give "a.gam". Without either it returns "", not dat.
     ''' </summary>
     Public Function getfile(ByVal dat As String) As String
         Dim tmp As Integer = Len(dat)
         Dim x As Integer
         On Error GoTo maderror
         For x = tmp To 1 Step -1
-            If Mid$(dat, x, 1) = "\" Then
+            If Mid$(dat, x, 1) = "\" Or Mid$(dat, x, 1) = "/" Then
                 getfile = Mid(dat, x + 1, 999)
                 Exit Function
             End If

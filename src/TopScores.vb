@@ -79,6 +79,23 @@ Public Class TopScores
 
     End Sub
 
+    ''' <summary>
+    ''' Writes the list back as records 1 to 10, in readscores' layout.
+    ''' </summary>
+    Public Sub writescores()
+        Dim i As Integer
+        Dim tscore As New KRDB
+        tscore.AddStringField(25)
+        tscore.AddIntegerField()
+        tscore.OpenDatabase(apppath() & "scores")
+        For i = 1 To 10
+            tscore.StrField(0) = names(i)
+            tscore.IntField(1) = scorevalues(i)
+            tscore.WriteCurrentRecord(i)
+        Next i
+        tscore.CloseDatabase()
+    End Sub
+
     Public Sub displayscores()
         Dim i As Integer
         wgwin.cls()
@@ -200,6 +217,16 @@ Public Class TopScores
         readLastName = s
     End Function
    
+    Public Sub writeLastName(ByVal tname As String)
+        Dim h As New KRDB
+        h.AddStringField(25)
+        h.AddIntegerField()
+        h.OpenDatabase(apppath() & "scores")
+        h.StrField(0) = tname
+        h.WriteCurrentRecord(11)
+        h.CloseDatabase()
+    End Sub
+
     Private Sub miclear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miclear.Click
         Dim i As Integer
         If mtplace Then

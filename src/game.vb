@@ -356,7 +356,7 @@ tryxy:
     End Sub
 
     ''' <summary>
-    ''' Records 1 to 6 hold the settings and counters. From record 8, each cell's home column and
+    ''' Records 1 to 7 hold the settings and counters. From record 8, each cell's home column and
     ''' row follow as a pair, in row-major order.
     ''' </summary>
     Public Sub loadgame(ByVal tfil As String)
@@ -391,7 +391,7 @@ tryxy:
         db.ReadRecord(6)
         tn = db.IntField(0)
         tilesleft = tn
-        db.ReadRecord(6)
+        db.ReadRecord(7)
         tn = db.IntField(0)
         useboarders = tn
         Dim x, y, c As Integer
@@ -413,7 +413,7 @@ tryxy:
         Next
         db.AddStringField(40)
         db.ReadRecord(25)
-        PicName = db.StrVar(1)
+        PicName = db.StrField(1)
         savelastfile(Picname)
         db.CloseDatabase
         gwin.ZeusImageArray(0).img.Dispose()
@@ -462,6 +462,37 @@ tryxy:
         redraw()
     End Sub
 
+    ''' <summary>
+    ''' Writes the file loadgame reads, record for record.
+    ''' </summary>
+    Public Sub savegame(ByVal tfil As String)
+        Dim db As New KRDB
+        db.AddIntegerField()
+        If db.OpenDatabase(tfil, 2) = 0 Then Exit Sub
+        Dim x, y, c As Integer
+        c = 1
+        For Each tn As Integer In New Integer() {gridsz, gridct, GameLevel, score, totalclicks, tilesleft, useboarders}
+            db.IntField(0) = tn
+            db.WriteCurrentRecord(c)
+            c += 1
+        Next
+        c = 8
+        For y = 0 To gridct
+            For x = 0 To gridct
+                db.IntField(0) = rgridx(x, y)
+                db.WriteCurrentRecord(c)
+                c += 1
+                db.IntField(0) = rgridy(x, y)
+                db.WriteCurrentRecord(c)
+                c += 1
+            Next
+        Next
+        db.AddStringField(40)
+        db.StrField(1) = PicName
+        db.WriteCurrentRecord(25)
+        db.CloseDatabase()
+    End Sub
+
     Public Function getlastfile() As String
         Dim db As New KRDB
         db.AddStringField(40)
@@ -472,8 +503,20 @@ tryxy:
         End If
         db.ReadRecord(1)
         db.CloseDatabase()
-        Return db.strvar(0)
+        Return db.StrField(0)
     End Function
+
+    ''' <summary>
+    ''' Stores the picture name where getlastfile reads it, so the next start opens it.
+    ''' </summary>
+    Public Sub savelastfile(ByVal tname As String)
+        Dim db As New KRDB
+        db.AddStringField(40)
+        If db.OpenDatabase(apppath() + "LastPuzzle", 4) = 0 Then Exit Sub
+        db.StrField(0) = tname
+        db.WriteCurrentRecord(1)
+        db.CloseDatabase()
+    End Sub
 
     Public Sub doloadpicture()
         Dim t As New PictureLoader

@@ -105,14 +105,14 @@ Public Class KRDB
     End Sub
     ''' <summary>
     ''' tmode is a System.IO.FileMode value from 1 (CreateNew) to 6 (Append); 3 is Open, which fails
-    ''' when the file is missing. Returns 1 on success, or when a file is already open (the new name
+    ''' when the file is missing, and 4 (OpenOrCreate) is the default. Returns 1 on success, or when a file is already open (the new name
     ''' is then ignored), and 0 otherwise.
     ''' </summary>
-    Public Function OpenDatabase(ByVal fname As String, ByVal tmode As Byte) As Integer
+    Public Function OpenDatabase(ByVal fname As String, Optional ByVal tmode As Byte = 4) As Integer
         If FileOpen = 1 Then Return 1
         If tmode <= 0 Or tmode > 6 Then Return 0
         Try
-            KRDBFileSystem = New System.IO.FileStream(fname, tmode)
+            KRDBFileSystem = New System.IO.FileStream(fname, CType(tmode, System.IO.FileMode))
         Catch
             FileOpen = 0
             Return 0
@@ -130,7 +130,7 @@ Public Class KRDB
         If IDXFileOpen = 1 Then Return 1
         If tmode <= 0 Or tmode > 6 Then Return 0
         Try
-            IDXFileSystem = New System.IO.FileStream(fname, tmode)
+            IDXFileSystem = New System.IO.FileStream(fname, CType(tmode, System.IO.FileMode))
         Catch
             IDXFileOpen = 0
             Return 0
