@@ -105,8 +105,8 @@ Public Class KRDB
     End Sub
     ''' <summary>
     ''' tmode is a System.IO.FileMode value from 1 (CreateNew) to 6 (Append); 3 is Open, which fails
-    ''' when the file is missing, and 4 (OpenOrCreate) is the default. Returns 1 on success, or when a file is already open (the new name
-    ''' is then ignored), and 0 otherwise.
+    ''' when the file is missing, and 4 (OpenOrCreate) is the default. Returns 1 on success, or when a
+    ''' file is already open (the new name is then ignored), and 0 otherwise.
     ''' </summary>
     Public Function OpenDatabase(ByVal fname As String, Optional ByVal tmode As Byte = 4) As Integer
         If FileOpen = 1 Then Return 1
