@@ -30,7 +30,7 @@ Public Class FormTests
     Public Sub SaveDialogAddsTheExtension()
         Dim dialog As New FileDialog
         dialog.DialogType = 1
-        dialog.Path = Path.GetTempPath()
+        dialog.Path = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
         dialog.FName.Text = "level1"
         dialog.dook()
         Assert.Equal("level1.gam", dialog.FileName)
