@@ -291,7 +291,7 @@ Public Class KRDB
             ' No deleted slot was found, so the record goes at the end of the file.
             RecordWrite.BaseStream.Seek(0, System.IO.SeekOrigin.End)
             RecordWrite.Write(RecordLives)
-            ndx = RecordCount
+            ndx = RecordCount + 1
         End If
         For nextrecord = 0 To FieldIndex - 1                          ' write the current record
             Select Case FieldType(nextrecord)

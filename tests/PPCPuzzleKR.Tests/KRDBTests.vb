@@ -17,7 +17,7 @@ Public Class KRDBTests
         For i As Integer = 1 To 3
             db.StrField(0) = "name" & i
             db.IntField(1) = i * 10
-            db.AddCurrentRecord()
+            Assert.Equal(i, db.AddCurrentRecord())
         Next
         Assert.Equal(3, db.RecordCount)
         Assert.Equal(1, db.ReadRecord(2))
