@@ -103,7 +103,7 @@ Module Module1
         ' WCE_PlaySoundBytes plays WAV data held as bytes in memory.
     End Function
     <Runtime.InteropServices.DllImport("coredll.dll", EntryPoint:="keybd_event", ExactSpelling:=True, CharSet:=Runtime.InteropServices.CharSet.Ansi, SetLastError:=True)> _
-    Public Sub keybd_event(ByVal bVK As Byte, ByVal bScan As Byte, ByVal dwFlags As Long, ByVal dwExtraInfo As Long)
+    Public Sub keybd_event(ByVal bVK As Byte, ByVal bScan As Byte, ByVal dwFlags As Integer, ByVal dwExtraInfo As Integer)
     End Sub
     ''' <summary>
     ''' ShowDialog blocks until the score form closes; the form is disposed afterwards.
@@ -195,6 +195,7 @@ maderror:
         If sts = System.Windows.Forms.DialogResult.Cancel Then
             ' 1 means cancelled; 0 is returned after game.savegame.
             dosaveas = 1
+            tdialog.Dispose()
             Exit Function
         End If
 
@@ -219,7 +220,10 @@ maderror:
         tdialog.msg.Text = "Select the saved game you wish to load." & vbCrLf
         tdialog.ZeusOnly = True
         sts = tdialog.ShowDialog()
-        If sts = System.Windows.Forms.DialogResult.Cancel Then GoTo gotoend
+        If sts = System.Windows.Forms.DialogResult.Cancel Then
+            tdialog.Dispose()
+            GoTo gotoend
+        End If
         tname = tdialog.FullPath
         tdialog.Dispose()
         game.loadgame(tname)

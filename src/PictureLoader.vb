@@ -112,6 +112,7 @@ Public Class PictureLoader
             ' coordinates assume a 240 by 240 image: the right strip starts at 236 and is 4
             ' wide, so it covers columns 236 to 239. On a smaller image, parts of the frame
             ' fall outside.
+            If Me.PictureBox1.Image IsNot Nothing Then Me.PictureBox1.Image.Dispose()
             Me.PictureBox1.Image = New Bitmap(mFullPath)
             Dim Graf As Graphics = Graphics.FromImage(PictureBox1.Image)
             Dim Shader As New SolidBrush(Color.FromArgb(202, 192, &H28))

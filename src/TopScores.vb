@@ -229,16 +229,15 @@ Public Class TopScores
 
     Private Sub miclear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miclear.Click
         Dim i As Integer
-        If mtplace Then
-            i = MsgBox("YAre you sure you want to clear all the scores?", MsgBoxStyle.YesNo, ProgName)
-            If i <> 6 Then Exit Sub
-        End If
+        i = MsgBox("YAre you sure you want to clear all the scores?", MsgBoxStyle.YesNo, ProgName)
+        If i <> 6 Then Exit Sub
         For i = 1 To 10
             names(i) = ""
             scorevalues(i) = 0
         Next
-        mtplace = checkscores(mcurrentscore)
-        ' Reassigning reruns the visibility rules against the cleared list.
+        mtplace = 0
+        ' Reassigning reruns the visibility rules against the cleared list, and for a nonzero
+        ' score sets mtplace again.
         currentscore = mcurrentscore
         displayscores()
     End Sub

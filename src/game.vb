@@ -74,6 +74,11 @@ Partial Module game
         ' In peek mode the screen shows the solved picture, so the tapped cell is a piece's home.
         ' Find the cell that holds that piece and select it.
         If peekmode = 1 And Selected = 0 Then
+            ' A piece locked at home is the one in the tapped cell, and it stays locked.
+            If sgrid(x, y) = 2 Then
+                playsound("thud.wav")
+                Exit Sub
+            End If
             playsound("click.wav")
             For x1 As Byte = 0 To gridct
                 For y1 As Byte = 0 To gridct

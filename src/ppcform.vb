@@ -164,8 +164,9 @@ Public Class PPCForm
         End Set
     End Property
     ''' <summary>
-    ''' The old font is disposed before it is replaced. The buffer is cleared to white but not
-    ''' invalidated, so the screen changes only on the next invalidate or BlitScreen.
+    ''' The old font is disposed before it is replaced, unless labels, text boxes or buttons made
+    ''' with it may still use it. The buffer is cleared to white but not invalidated, so the screen
+    ''' changes only on the next invalidate or BlitScreen.
     ''' </summary>
     Public Sub Reset()
         mAutoUpdate = 1
@@ -173,10 +174,11 @@ Public Class PPCForm
         BGBrush.Color = Color.White
         penBrush.Color = Color.Black
         mFormBGColor = Color.White
+        mFormTextColor = Color.Black
         mFormPenColor = Color.Black
         mFormBrushColor = Color.Black
         penRect.Color = Color.Black
-        Me.fnt.Dispose()
+        If Me.Controls.Count = 0 Then Me.fnt.Dispose()
         bmg.FillRectangle(BGBrush, 0, 0, 240, 270)
         Me.fnt = New System.Drawing.Font(System.Drawing.FontFamily.GenericMonospace, 8.25!, System.Drawing.FontStyle.Regular)
     End Sub

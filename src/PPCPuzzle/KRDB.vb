@@ -105,19 +105,21 @@ Public Class KRDB
     End Sub
     ''' <summary>
     ''' tmode is a System.IO.FileMode value from 1 (CreateNew) to 6 (Append); 3 is Open, which fails
-    ''' when the file is missing, and 4 (OpenOrCreate) is the default. Returns 1 on success, or when a
-    ''' file is already open (the new name is then ignored), and 0 otherwise.
+    ''' when the file is missing, and 4 (OpenOrCreate) is the default. 6 opens the file write-only, so
+    ''' it cannot be read and the stream is closed again. Returns 1 on success, or when a file is
+    ''' already open (the new name is then ignored), and 0 otherwise.
     ''' </summary>
     Public Function OpenDatabase(ByVal fname As String, Optional ByVal tmode As Byte = 4) As Integer
         If FileOpen = 1 Then Return 1
         If tmode <= 0 Or tmode > 6 Then Return 0
         Try
             KRDBFileSystem = New System.IO.FileStream(fname, CType(tmode, System.IO.FileMode))
+            RecordRead = New System.IO.BinaryReader(KRDBFileSystem)
         Catch
+            If KRDBFileSystem IsNot Nothing Then KRDBFileSystem.Close()
             FileOpen = 0
             Return 0
         End Try
-        RecordRead = New System.IO.BinaryReader(KRDBFileSystem)
         RecordWrite = New System.IO.BinaryWriter(KRDBFileSystem)
         FileName = fname
         FileOpen = 1
@@ -131,11 +133,12 @@ Public Class KRDB
         If tmode <= 0 Or tmode > 6 Then Return 0
         Try
             IDXFileSystem = New System.IO.FileStream(fname, CType(tmode, System.IO.FileMode))
+            IDXRead = New System.IO.BinaryReader(IDXFileSystem)
         Catch
+            If IDXFileSystem IsNot Nothing Then IDXFileSystem.Close()
             IDXFileOpen = 0
             Return 0
         End Try
-        IDXRead = New System.IO.BinaryReader(IDXFileSystem)
         IDXWrite = New System.IO.BinaryWriter(IDXFileSystem)
         IDXFileOpen = 1
         Return 1
@@ -206,7 +209,7 @@ Public Class KRDB
     Public Property IntField(ByVal Index As Integer) As Integer
         Get
             If Index > FieldIndex Then
-                Return ""
+                Return 0
             End If
             ' Text fields are parsed with Val and Single fields are rounded to the nearest
             ' integer.
@@ -238,7 +241,7 @@ Public Class KRDB
     Public Property SngField(ByVal Index As Integer) As Single
         Get
             If Index > FieldIndex Then
-                Return ""
+                Return 0
             End If
             Select Case FieldType(Index)
                 Case 1

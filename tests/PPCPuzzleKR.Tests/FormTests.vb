@@ -37,6 +37,16 @@ Public Class FormTests
         Assert.Equal(DialogResult.OK, dialog.DialogResult)
     End Sub
 
+    <Fact>
+    Public Sub ResetLeavesChildControlsDrawable()
+        Dim win As New PPCForm
+        win.ZeusAddLabel(0, 0, 0, 100, 20, "Score")
+        win.Reset()
+        Using bm As New Bitmap(100, 20)
+            win.ZeusLabelArray(0).DrawToBitmap(bm, New Rectangle(0, 0, 100, 20))
+        End Using
+    End Sub
+
     Private Sub WriteDateFile(ByVal daysAgo As Integer)
         Using w As New BinaryWriter(New FileStream("\windows\" & regname, FileMode.Create))
             w.Write(Now.Date.AddDays(-daysAgo).ToString().PadRight(30))

@@ -42,6 +42,11 @@ Public Class KRDBTests
         db.ReadRecord(3)
         Assert.Equal("name3", db.StrField(0))
         db.CloseDatabase()
+
+        ' Append mode cannot be read, so it fails and leaves the file free to open again.
+        Assert.Equal(0, db.OpenDatabase(f, 6))
+        Assert.Equal(1, db.OpenDatabase(f, 3))
+        db.CloseDatabase()
         File.Delete(f)
     End Sub
 End Class
