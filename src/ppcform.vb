@@ -217,7 +217,7 @@ Public Class PPCForm
     ''' <summary>
     ''' "-" selects Courier New, "+" selects Tahoma, and "" keeps the current family. A size below 1
     ''' becomes 8.25. tStyle indexes fts: 0 regular, 1 bold, 2 italic, 3 strikeout, 4 underline. Any
-    ''' other value becomes 0.
+    ''' other value becomes 0. The old font is disposed as in Reset.
     ''' </summary>
     Public Sub SetFont(ByVal tFont As String, ByVal tSize As Single, ByVal tStyle As Integer)
         If tFont = "-" Then tFont = "Courier New"
@@ -225,6 +225,7 @@ Public Class PPCForm
         If tFont = "" Then tFont = Me.FormFont.Name
         If tSize < 1 Then tSize = 8.25!
         If tStyle < 0 Or tStyle > 4 Then tStyle = 0
+        If Me.Controls.Count = 0 Then Me.fnt.Dispose()
         Me.fnt = New System.Drawing.Font(tFont, tSize, fts(tStyle))
     End Sub
     ''' <summary>
