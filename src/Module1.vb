@@ -189,7 +189,7 @@ maderror:
         tdialog.DialogType = 1
         tdialog.ShowFolders = False
         tdialog.Path = apppath()
-        tdialog.msg.Text = "Enter a name for the game you want to save." & vbCrLf & vbCrLf & "'.gam' will be added if it is not included."
+        tdialog.MSG.Text = "Enter a name for the game you want to save." & vbCrLf & vbCrLf & "'.gam' will be added if it is not included."
         tdialog.ZeusOnly = True
         sts = tdialog.ShowDialog()
         If sts = System.Windows.Forms.DialogResult.Cancel Then
@@ -217,7 +217,7 @@ maderror:
         tdialog.DialogType = 0
         tdialog.ShowFolders = False
         tdialog.Path = apppath()
-        tdialog.msg.Text = "Select the saved game you wish to load." & vbCrLf
+        tdialog.MSG.Text = "Select the saved game you wish to load." & vbCrLf
         tdialog.ZeusOnly = True
         sts = tdialog.ShowDialog()
         If sts = System.Windows.Forms.DialogResult.Cancel Then

@@ -26,7 +26,7 @@ Public Class TopScores
         wgwin.Height = 150
         wgwin.UpdateAuto = 0
         Controls.Add(wgwin)
-        textbox1.Text = readLastName()
+        TextBox1.Text = readLastName()
     End Sub
     Public Property currentscore() As Integer
         Get
@@ -65,14 +65,14 @@ Public Class TopScores
     ''' </summary>
     Public Sub readscores()
         Dim i As Integer
-        Dim tscore As New krdb
-        tscore.addstringfield(25)
-        tscore.addintegerfield()
+        Dim tscore As New KRDB
+        tscore.AddStringField(25)
+        tscore.AddIntegerField()
         tscore.OpenDatabase(apppath() & "scores")
         For i = 1 To 10
-            tscore.readrecord(i)
-            names(i) = tscore.strfield(0)
-            scorevalues(i) = tscore.intfield(1)
+            tscore.ReadRecord(i)
+            names(i) = tscore.StrField(0)
+            scorevalues(i) = tscore.IntField(1)
         Next i
         tscore.CloseDatabase()
         displayscores()
@@ -209,10 +209,10 @@ Public Class TopScores
         Dim h As New KRDB
         Dim s As String
         h.AddStringField(25)
-        h.addintegerfield()
+        h.AddIntegerField()
         h.OpenDatabase(apppath() & "scores")
         h.ReadRecord(11)
-        s = h.strfield(0)
+        s = h.StrField(0)
         h.CloseDatabase()
         readLastName = s
     End Function

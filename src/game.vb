@@ -73,7 +73,7 @@ Partial Module game
 
         ' In peek mode the screen shows the solved picture, so the tapped cell is a piece's home.
         ' Find the cell that holds that piece and select it.
-        If peekmode = 1 And Selected = 0 Then
+        If PeekMode = 1 And selected = 0 Then
             ' A piece locked at home is the one in the tapped cell, and it stays locked.
             If sgrid(x, y) = 2 Then
                 playsound("thud.wav")
@@ -97,7 +97,7 @@ Partial Module game
             Exit Sub
         End If
 
-        If Selected = 0 Then
+        If selected = 0 Then
             If sgrid(x, y) = 2 Then
                 playsound("thud.wav")
                 Exit Sub
@@ -106,9 +106,9 @@ Partial Module game
             DrawCurs(1, x * gridsz, y * gridsz)
             gwin.BlitScreen()
             sgrid(x, y) = 1
-            Selectx = x
-            SelectY = y
-            Selected = 1
+            selectx = x
+            selecty = y
+            selected = 1
             Exit Sub
         End If
 
@@ -124,8 +124,8 @@ Partial Module game
         ' Tapping the selected cell again cancels the selection.
         If x = selectx And y = selecty Then
             playsound("click.wav")
-            Selected = 0
-            sgrid(Selectx, selecty) = 0
+            selected = 0
+            sgrid(selectx, selecty) = 0
             redraw()
             Exit Sub
         End If
@@ -145,7 +145,7 @@ Partial Module game
         rgridy(selectx, selecty) = y2
 
         sgrid(selectx, selecty) = 0
-        Selected = 0
+        selected = 0
         ' redraw scores newly placed pieces and returns how many are still out of place.
         tilesleft = redraw()
         If tilesleft = 0 Then
@@ -225,7 +225,7 @@ Partial Module game
     Public Sub ResetGame(ByVal stlvl As Integer)
         GameLevel = stlvl
         gwin.ZeusImageArray(0).img.Dispose()
-        gwin.ZeusImageArray(0).img = New Bitmap(apppath() + picname)
+        gwin.ZeusImageArray(0).img = New Bitmap(apppath() + PicName)
         ' The frame is painted into the picture itself, so edge pieces carry frame segments that
         ' show where they belong.
         If useboarders = 1 Then
@@ -252,7 +252,7 @@ Partial Module game
         gwin.BlitScreen()
         Dim tst As String = getlastfile()
         gwin.AddBitmap(0, tst)
-        picname = tst
+        PicName = tst
         gwin.AddBitmap(1, "BlackYellowCurs.bmp")
         gwin.AddBitmap(2, "BlackCurs.bmp")
         If useboarders = 1 Then
@@ -368,7 +368,7 @@ tryxy:
         Dim db As New KRDB
         db.AddIntegerField()
         If db.OpenDatabase(tfil, 3) = 0 Then
-            MsgBox("Save Game not Found", 0, progname)
+            MsgBox("Save Game not Found", 0, ProgName)
             Exit Sub
         End If
         Dim tn As Integer
@@ -419,8 +419,8 @@ tryxy:
         db.AddStringField(40)
         db.ReadRecord(25)
         PicName = db.StrField(1)
-        savelastfile(Picname)
-        db.CloseDatabase
+        savelastfile(PicName)
+        db.CloseDatabase()
         gwin.ZeusImageArray(0).img.Dispose()
         gwin.ZeusImageArray(0).img = New Bitmap(apppath() + PicName)
         If useboarders = 1 Then
@@ -592,7 +592,7 @@ tryxy:
             Exit Function
         End If
         If gamestart = 0 Then Exit Function
-        peekmode = 1
+        PeekMode = 1
         For y = 0 To gridct
             For x = 0 To gridct
                 Call DrawBitmap(x * gridsz, y * gridsz, x, y)
@@ -603,7 +603,7 @@ tryxy:
                         c = c + 1
                     End If
                 End If
-                If Selected = 1 AndAlso rgridx(selectx, selecty) = x AndAlso rgridy(selectx, selecty) = y Then DrawCurs(1, x * gridsz, y * gridsz)
+                If selected = 1 AndAlso rgridx(selectx, selecty) = x AndAlso rgridy(selectx, selecty) = y Then DrawCurs(1, x * gridsz, y * gridsz)
             Next
         Next
         Call drawscore(1)
