@@ -9,7 +9,7 @@ Public Class FileDialog
     Private mPath As String = ""
     Private mFullPath As String = ""
     Private mFolder As String = ""
-    Private mDBOX As Int32 = 0
+    Private mDialogType As Int32 = 0
     Private mShowFolders As Boolean = False
     Private mZeusOnly As Boolean = True
 	Public Sub New()
@@ -42,18 +42,18 @@ Public Class FileDialog
 
     Public Property DialogType() As Int32
         Get
-            Return mDBOX
+            Return mDialogType
         End Get
         Set(ByVal Value As Int32)
             Select Case Value
                 Case 0
-                    mDBOX = Value
+                    mDialogType = Value
                     ButAction.Text = "Load"
                 Case 1
-                    mDBOX = Value
+                    mDialogType = Value
                     ButAction.Text = "Save"
                 Case Else
-                    mDBOX = Value
+                    mDialogType = Value
                     ButAction.Text = "Load"
             End Select
         End Set
@@ -116,18 +116,18 @@ Public Class FileDialog
     End Sub
 
     Public Sub loadfiles(ByVal xPath As String)
-        Dim tmp1 As ListViewItem
+        Dim item As ListViewItem
         Dim a As String
         ' xPath must name an existing folder. GetFiles throws on an empty or missing path.
         For Each a In System.IO.Directory.GetFiles(xPath)
-            tmp1 = New ListViewItem
+            item = New ListViewItem
             Dim tfile As String
             Dim tdir As String
             tfile = getfile(a)
             tdir = getdir(a)
-            tmp1.Text = tfile
-            tmp1.SubItems.Add(tdir)
-            tmp1.SubItems.Add(a)
+            item.Text = tfile
+            item.SubItems.Add(tdir)
+            item.SubItems.Add(a)
             ' When ZeusOnly is set, the item is still built for every file but is added only for
             ' saves.
             If ZeusOnly = True Then
@@ -136,40 +136,40 @@ Public Class FileDialog
                 If InStr(tfile, ".gam") > 0 Then
                     ' The type code matches the ImageList order: 0 is a save, 1 is an exe, 2 is
                     ' any other file, 3 is a folder.
-                    tmp1.ImageIndex = 0
-                    tmp1.SubItems.Add("0")
-                    Files.Items.Add(tmp1)
+                    item.ImageIndex = 0
+                    item.SubItems.Add("0")
+                    Files.Items.Add(item)
                 End If
             Else
                 If InStr(tfile, ".gam") > 0 Then
-                    tmp1.ImageIndex = 0
-                    tmp1.SubItems.Add("0")
+                    item.ImageIndex = 0
+                    item.SubItems.Add("0")
                 ElseIf InStr(tfile, ".exe") > 0 Then
-                    tmp1.ImageIndex = 1
-                    tmp1.SubItems.Add("1")
+                    item.ImageIndex = 1
+                    item.SubItems.Add("1")
                 Else
-                    tmp1.ImageIndex = 2
-                    tmp1.SubItems.Add("2")
+                    item.ImageIndex = 2
+                    item.SubItems.Add("2")
                 End If
-                Files.Items.Add(tmp1)
+                Files.Items.Add(item)
             End If
         Next
     End Sub
     Public Sub loadfolders(ByVal xPath As String)
-        Dim tmp1 As ListViewItem
+        Dim item As ListViewItem
         Dim a As String
         For Each a In System.IO.Directory.GetDirectories(xPath)
-            tmp1 = New ListViewItem
+            item = New ListViewItem
             Dim tfile As String
             Dim tdir As String
             tfile = getfile(a)
             tdir = getdir(a)
-            tmp1.Text = tfile
-            tmp1.SubItems.Add(tdir)
-            tmp1.SubItems.Add(a)
-            tmp1.ImageIndex = 3
-            tmp1.SubItems.Add("3")
-            Files.Items.Add(tmp1)
+            item.Text = tfile
+            item.SubItems.Add(tdir)
+            item.SubItems.Add(a)
+            item.ImageIndex = 3
+            item.SubItems.Add("3")
+            Files.Items.Add(item)
         Next
     End Sub
     Public Sub updatefiles()
@@ -197,9 +197,9 @@ Public Class FileDialog
         End If
     End Sub
     Public Sub dook()
-        Dim tmp1 As Integer
+        Dim msgResult As Integer
         ' Only mode 1 saves. Any other DialogType value behaves as load.
-        If mDBOX = 1 Then
+        If mDialogType = 1 Then
             If FName.Text = "" Then
                 MsgBox("You must enter a save game name", MsgBoxStyle.OKOnly, game.ProgName)
                 Exit Sub
@@ -211,9 +211,9 @@ Public Class FileDialog
             ' directory.
             mFullPath = mPath & "\" & FName.Text
             If System.IO.File.Exists(mFullPath) Then
-                tmp1 = MsgBox("That File Exists.  Do you wish to overwrite it?", MsgBoxStyle.YesNo, "File Exists")
+                msgResult = MsgBox("That File Exists.  Do you wish to overwrite it?", MsgBoxStyle.YesNo, "File Exists")
                 ' 7 is the No result of MsgBox. Returning here keeps the dialog open.
-                If tmp1 = 7 Then Exit Sub
+                If msgResult = 7 Then Exit Sub
             End If
         Else
             If Files.SelectedIndices.Count = 0 Then

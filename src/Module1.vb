@@ -51,9 +51,9 @@ Module Module1
     ''' Starts iexplore.exe with tpath as its command line.
     ''' </summary>
     Public Sub runie(ByVal tpath As String)
-        Dim proccessinfomation As New ProcessInfo
+        Dim processinformation As New ProcessInfo
         Dim progstr As String = "iexplore.exe"
-        CreateProcess(progstr, tpath, IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, New Byte(128) {}, proccessinfomation)
+        CreateProcess(progstr, tpath, IntPtr.Zero, IntPtr.Zero, 0, 0, IntPtr.Zero, IntPtr.Zero, New Byte(128) {}, processinformation)
     End Sub
     ''' <summary>
     ''' Passed by reference, so CreateProcess fills these four fields in declared order; they must

@@ -16,7 +16,7 @@ Public Class PictureLoader
     Dim mPath As String = ""
     Dim mFullPath As String = ""
     Dim mFolder As String = ""
-    Dim mDBOX As Integer = 0
+    Dim mDialogType As Integer = 0
     Dim mShowFolders As Boolean = False
     Dim mZeusOnly As Boolean = True
     Public Property ZeusOnly() As Boolean
@@ -44,18 +44,18 @@ Public Class PictureLoader
     Public Property DialogType() As Integer
 
         Get
-            DialogType = mDBOX
+            DialogType = mDialogType
         End Get
         Set(ByVal Value As Integer)
             Select Case Value
                 Case 0
-                    mDBOX = Value
+                    mDialogType = Value
                     ButAction.Text = "Load"
                 Case 1
-                    mDBOX = Value
+                    mDialogType = Value
                     ButAction.Text = "Save"
                 Case Else
-                    mDBOX = Value
+                    mDialogType = Value
                     ButAction.Text = "Load"
 
             End Select
@@ -144,7 +144,7 @@ Public Class PictureLoader
         End If
     End Sub
     Public Sub dook()
-        If mDBOX = 1 Then
+        If mDialogType = 1 Then
             If FName.Text = "" Then
                 MsgBox("You must enter a save game name", , game.ProgName)
                 Exit Sub

@@ -206,25 +206,25 @@ Public Class TopScores
         checkscores = 0
     End Function
     Public Function readLastName() As String
-        Dim h As New KRDB
+        Dim db As New KRDB
         Dim s As String
-        h.AddStringField(25)
-        h.AddIntegerField()
-        h.OpenDatabase(apppath() & "scores")
-        h.ReadRecord(11)
-        s = h.StrField(0)
-        h.CloseDatabase()
+        db.AddStringField(25)
+        db.AddIntegerField()
+        db.OpenDatabase(apppath() & "scores")
+        db.ReadRecord(11)
+        s = db.StrField(0)
+        db.CloseDatabase()
         readLastName = s
     End Function
    
     Public Sub writeLastName(ByVal tname As String)
-        Dim h As New KRDB
-        h.AddStringField(25)
-        h.AddIntegerField()
-        h.OpenDatabase(apppath() & "scores")
-        h.StrField(0) = tname
-        h.WriteCurrentRecord(11)
-        h.CloseDatabase()
+        Dim db As New KRDB
+        db.AddStringField(25)
+        db.AddIntegerField()
+        db.OpenDatabase(apppath() & "scores")
+        db.StrField(0) = tname
+        db.WriteCurrentRecord(11)
+        db.CloseDatabase()
     End Sub
 
     Private Sub miclear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miclear.Click

@@ -161,7 +161,7 @@ Partial Module game
     ''' is 0, when the whole picture is shown unscored.
     ''' </summary>
     Function redraw() As Integer
-        Dim newx As Integer = 0, x, c, y As Integer
+        Dim landed As Integer = 0, x, c, y As Integer
         c = 0
         For y = 0 To gridct
             For x = 0 To gridct
@@ -172,11 +172,11 @@ Partial Module game
                         ' without borders pays double.
                         If sgrid(x, y) <> 2 Then
                             sgrid(x, y) = 2
-                            ' newx keeps the sound to once per redraw, even when several pieces
+                            ' landed keeps the sound to once per redraw, even when several pieces
                             ' land at once.
-                            If newx = 0 Then playsound("big.wav")
+                            If landed = 0 Then playsound("big.wav")
                             If useboarders = 1 Then score = score + tilescore Else score = score + tilescore * 2
-                            newx = 1
+                            landed = 1
                         End If
                     Else
                         Call DrawCurs(2, x * gridsz, y * gridsz)
@@ -524,18 +524,18 @@ tryxy:
     End Sub
 
     Public Sub doloadpicture()
-        Dim t As New PictureLoader
-        t.Text = "Load Picture"
-        t.DialogType = 0
-        t.ShowFolders = False
-        t.Path = apppath()
-        t.ZeusOnly = True
+        Dim dialog As New PictureLoader
+        dialog.Text = "Load Picture"
+        dialog.DialogType = 0
+        dialog.ShowFolders = False
+        dialog.Path = apppath()
+        dialog.ZeusOnly = True
         Dim x As DialogResult
-        x = t.ShowDialog
+        x = dialog.ShowDialog
         If x = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
-        Dim tstr As String = t.FullPath
-        t.Dispose()
+        Dim tstr As String = dialog.FullPath
+        dialog.Dispose()
         displaypicture(tstr)
     End Sub
 

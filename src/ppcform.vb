@@ -45,16 +45,16 @@ Public Class PPCForm
             Get
                 Return targrect.Width
             End Get
-            Set(ByVal ValueY As Integer)
-                targrect.Width = ValueY
+            Set(ByVal Value As Integer)
+                targrect.Width = Value
             End Set
         End Property
         Public Property targHeight() As Integer
             Get
                 Return targrect.Height
             End Get
-            Set(ByVal ValueY As Integer)
-                targrect.Height = ValueY
+            Set(ByVal Value As Integer)
+                targrect.Height = Value
             End Set
         End Property
 
@@ -90,7 +90,7 @@ Public Class PPCForm
     Private mFormPenColor As New Color
     Private mFormBrushColor As New Color
     Private mAutoUpdate As Integer = 1
-    Public Event MDown(ByVal mouseY As Integer, ByVal p1 As Integer)
+    Public Event MDown(ByVal mouseX As Integer, ByVal mouseY As Integer)
     ''' <summary>
     ''' Each control array has a matching Integer array, where 1 means the slot has been created.
     ''' Both arrays are declared (10), giving slots 0 to 10, and they are always resized together so
@@ -154,10 +154,10 @@ Public Class PPCForm
     ''' </summary>
     Public Property MDownFlag() As Integer
         Get
-            Dim p1 As Integer
-            p1 = tMDownFlag
+            Dim taps As Integer
+            taps = tMDownFlag
             tMDownFlag = 0
-            Return p1
+            Return taps
         End Get
         Set(ByVal tnew As Integer)
             tMDownFlag = tnew
@@ -429,7 +429,7 @@ Public Class PPCForm
         Me.ZeusButtonArray(myitem).Text = mytext
         Me.ZeusButtonArray(myitem).Visible = True
     End Sub
-    Private Sub ZeusWindow_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub PPCForm_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         Me.IncMouse(e.X, e.Y)
         ' MDown receives the tap X first and the Y second, after the tap count has been
         ' incremented.
