@@ -111,8 +111,8 @@ Public Class FileDialog
         Files.HeaderStyle = ColumnHeaderStyle.Nonclickable
         Files.FullRowSelect = True
         ' Files are added before folders, so folders always list after them.
-        loadfiles((mPath))
-        If ShowFolders = True Then loadfolders((mPath))
+        loadfiles(mPath)
+        If ShowFolders = True Then loadfolders(mPath)
     End Sub
 
     Public Sub loadfiles(ByVal xPath As String)

@@ -39,13 +39,9 @@ Module Module1
         rnd = grnd.Next(tmin, tmax + 1)
     End Function
     Public Function apppath() As String
-        Dim xpath As String
-        Dim tpath As String
         ' Location is the plain path of the running executable. The result ends in the platform's
         ' directory separator so a file name can be appended directly, as in apppath() & "scores".
-        xpath = System.Reflection.Assembly.GetExecutingAssembly.Location
-        tpath = System.IO.Path.GetDirectoryName(xpath)
-        apppath = tpath & System.IO.Path.DirectorySeparatorChar
+        apppath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & System.IO.Path.DirectorySeparatorChar
     End Function
     ''' <summary>
     ''' Starts iexplore.exe with tpath as its command line.
@@ -92,7 +88,7 @@ Module Module1
         ' .. since specific instance handles are required to load only resources.
         ' .. the third parameter specifies various options to control playback.
         ' In this case the asynchronous flag lets the call return while the sound is still playing.
-        WCE_PlaySound(SoundName, IntPtr.Zero, Fix(CInt(SoundFlags.SND_FILENAME Or SoundFlags.SND_ASYNC)))
+        WCE_PlaySound(SoundName, IntPtr.Zero, SoundFlags.SND_FILENAME Or SoundFlags.SND_ASYNC)
     End Sub
     <Runtime.InteropServices.DllImport("CoreDll.dll", EntryPoint:="PlaySound", ExactSpelling:=True, CharSet:=Runtime.InteropServices.CharSet.Ansi, SetLastError:=True)> _
     Public Function WCE_PlaySound(<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.VBByRefStr)> ByRef szSound As String, ByVal hMod As IntPtr, ByVal flags As Integer) As Integer
@@ -145,10 +141,9 @@ Module Module1
     ''' label and returns "".
     ''' </summary>
     Public Function getdir(ByVal dat As String) As String
-        Dim tmp As Integer = Len(dat)
         Dim x As Integer
         On Error GoTo maderror
-        For x = tmp To 1 Step -1
+        For x = Len(dat) To 1 Step -1
             If Mid$(dat, x, 1) = "\" Or Mid$(dat, x, 1) = "/" Then
                 getdir = Mid$(dat, 1, x)
                 Exit Function
@@ -162,10 +157,9 @@ maderror:
     ''' "/Games/a.gam" give "a.gam". Without either it returns "", not dat.
     ''' </summary>
     Public Function getfile(ByVal dat As String) As String
-        Dim tmp As Integer = Len(dat)
         Dim x As Integer
         On Error GoTo maderror
-        For x = tmp To 1 Step -1
+        For x = Len(dat) To 1 Step -1
             If Mid$(dat, x, 1) = "\" Or Mid$(dat, x, 1) = "/" Then
                 getfile = Mid(dat, x + 1, 999)
                 Exit Function
@@ -177,7 +171,6 @@ maderror:
     Public Function dosaveas() As Integer
         Dim tdialog As New FileDialog
         Dim tname As String
-        Dim sts As System.Windows.Forms.DialogResult
 
         If RegFlg = 0 Then
             MsgBox("You may not save a game in Demo mode", , "Demo")
@@ -191,8 +184,7 @@ maderror:
         tdialog.Path = apppath()
         tdialog.MSG.Text = "Enter a name for the game you want to save." & vbCrLf & vbCrLf & "'.gam' will be added if it is not included."
         tdialog.ZeusOnly = True
-        sts = tdialog.ShowDialog()
-        If sts = System.Windows.Forms.DialogResult.Cancel Then
+        If tdialog.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then
             ' 1 means cancelled; 0 is returned after game.savegame.
             dosaveas = 1
             tdialog.Dispose()
@@ -208,7 +200,6 @@ maderror:
     Public Function doloadfile() As Integer
         Dim tdialog As New FileDialog
         Dim tname As String
-        Dim sts As System.Windows.Forms.DialogResult
         If RegFlg = 0 Then
             MsgBox("You may not load a game in Demo mode", , "Demo")
             Exit Function
@@ -219,8 +210,7 @@ maderror:
         tdialog.Path = apppath()
         tdialog.MSG.Text = "Select the saved game you wish to load." & vbCrLf
         tdialog.ZeusOnly = True
-        sts = tdialog.ShowDialog()
-        If sts = System.Windows.Forms.DialogResult.Cancel Then
+        If tdialog.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then
             tdialog.Dispose()
             GoTo gotoend
         End If

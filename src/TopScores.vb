@@ -192,7 +192,7 @@ Public Class TopScores
     Public Function checkscores(ByVal tscore As Integer) As Integer
         Dim i As Integer
         For i = 1 To 10
-            If names(i) = "" = True Or names(i) = Nothing Then
+            If names(i) = "" Or names(i) = Nothing Then
                 checkscores = i
                 Exit Function
             End If

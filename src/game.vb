@@ -56,9 +56,8 @@ Partial Module game
     Dim targrect As New Rectangle
 
     Public Sub gwin_MDOWN(ByVal mx As Integer, ByVal my As Integer) Handles gwin.MDown
-        Dim x, y, c As Integer
+        Dim x, y As Integer
 
-        c = 0
         ' Taps at y 240 or below fall in the score strip under the board.
         If my >= 240 Then Exit Sub
 
@@ -308,10 +307,8 @@ Partial Module game
         Next
         For y = 0 To gridct
             For x = 0 To gridct
-                tx = x * gridsz
-                ty = y * gridsz
-                gridx(x, y) = tx
-                gridy(x, y) = ty
+                gridx(x, y) = x * gridsz
+                gridy(x, y) = y * gridsz
             Next
         Next
 ' 255 marks an empty cell and is never a valid index.
@@ -371,7 +368,6 @@ tryxy:
             MsgBox("Save Game not Found", 0, ProgName)
             Exit Sub
         End If
-        Dim tn As Integer
         totalclicks = 0
         score = 0
         gamestart = 0
@@ -379,37 +375,28 @@ tryxy:
         selecty = 0
         selected = 0
         db.ReadRecord(1)
-        tn = db.IntField(0)
-        gridsz = tn
+        gridsz = db.IntField(0)
         db.ReadRecord(2)
-        tn = db.IntField(0)
-        gridct = tn
+        gridct = db.IntField(0)
         db.ReadRecord(3)
-        tn = db.IntField(0)
-        GameLevel = tn
+        GameLevel = db.IntField(0)
         db.ReadRecord(4)
-        tn = db.IntField(0)
-        score = tn
+        score = db.IntField(0)
         db.ReadRecord(5)
-        tn = db.IntField(0)
-        totalclicks = tn
+        totalclicks = db.IntField(0)
         db.ReadRecord(6)
-        tn = db.IntField(0)
-        tilesleft = tn
+        tilesleft = db.IntField(0)
         db.ReadRecord(7)
-        tn = db.IntField(0)
-        useboarders = tn
+        useboarders = db.IntField(0)
         Dim x, y, c As Integer
         c = 8
         For y = 0 To gridct
             For x = 0 To gridct
                 db.ReadRecord(c)
-                tn = db.IntField(0)
-                rgridx(x, y) = tn
+                rgridx(x, y) = db.IntField(0)
                 c += 1
                 db.ReadRecord(c)
-                tn = db.IntField(0)
-                rgridy(x, y) = tn
+                rgridy(x, y) = db.IntField(0)
                 c += 1
                 ' Pieces already home are locked before redraw, so loading does not score them
                 ' again.
@@ -452,13 +439,10 @@ tryxy:
             gridct = 9
             tilescore = 300
         End If
-        Dim tx, ty As Integer
         For y = 0 To gridct
             For x = 0 To gridct
-                tx = x * gridsz
-                ty = y * gridsz
-                gridx(x, y) = tx
-                gridy(x, y) = ty
+                gridx(x, y) = x * gridsz
+                gridy(x, y) = y * gridsz
             Next
         Next
 
@@ -530,9 +514,7 @@ tryxy:
         dialog.ShowFolders = False
         dialog.Path = apppath()
         dialog.ZeusOnly = True
-        Dim x As DialogResult
-        x = dialog.ShowDialog
-        If x = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        If dialog.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
         Dim tstr As String = dialog.FullPath
         dialog.Dispose()

@@ -79,8 +79,8 @@ Public Class PPCForm
                 Exit Sub
             End Try
             ' By default the source rectangle covers the whole bitmap.
-            srcW = CInt(img.Width)
-            srcH = CInt(img.Height)
+            srcW = img.Width
+            srcH = img.Height
             imageloaded = 1
         End Sub
     End Class
@@ -188,7 +188,7 @@ Public Class PPCForm
     ''' </summary>
     Public Property UpdateAuto() As Integer
         Get
-            Return CInt(mAutoUpdate)
+            Return mAutoUpdate
         End Get
         Set(ByVal BState As Integer)
             mAutoUpdate = BState

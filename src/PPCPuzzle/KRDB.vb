@@ -272,7 +272,6 @@ Public Class KRDB
     '
     Public Function AddCurrentRecord() As Integer
         ' writes the current record to the first available free spot in the db
-        Dim RecordDeleted As Byte = 0
         ' Reuses the first deleted slot, otherwise appends. RecordCount is read once when the loop
         ' starts, and each GetRecordStatus call moves the shared position, so the writer seeks
         ' again before the status byte.
@@ -319,7 +318,6 @@ Public Class KRDB
     ''' Appends even when a deleted slot exists, so the new record is always the last one.
     ''' </summary>
     Public Sub AddCurrentRecordToEnd()                                                ' adds new record always to the end
-        Dim RecordDeleted As Byte = 0
         Dim RecordLives As Byte = 1
         Dim nextrecord As Integer
         If FileOpen = 0 Then Exit Sub
@@ -342,7 +340,6 @@ Public Class KRDB
     ''' Overwrites record Record and marks it live.
     ''' </summary>
     Public Sub WriteCurrentRecord(ByVal Record As Integer)                        ' writes the current record to the specified record location
-        Dim RecordDeleted As Byte = 0
         Dim RecordLives As Byte = 1
         Dim nextrecord As Integer
         If Record < 1 Then Exit Sub
@@ -372,7 +369,6 @@ Public Class KRDB
         ' example past the end of the file. Returns 0 with the fields untouched when Record < 1 or
         ' no file is open.
         Dim x As Integer
-        Dim tstr As String
         Dim tdel As Byte
         If Record < 1 Then Exit Function
         If FileOpen = 0 Then Exit Function
@@ -386,7 +382,6 @@ Public Class KRDB
             For x = 0 To FieldIndex - 1
                 Select Case FieldType(x)
                     Case 1
-                        tstr = CurRecordStrings(x)
                         CurRecordStrings(x) = ""
                     Case 2
                         CurRecordIntegers(x) = 0
@@ -404,7 +399,6 @@ Public Class KRDB
             For x = 0 To FieldIndex - 1
                 Select Case FieldType(x)
                     Case 1
-                        tstr = CurRecordStrings(x)
                         CurRecordStrings(x) = ""
                     Case 2
                         CurRecordIntegers(x) = 0
@@ -419,7 +413,6 @@ Public Class KRDB
             For x = 0 To FieldIndex - 1
                 Select Case FieldType(x)
                     Case 1      ' read a string
-                        tstr = CurRecordStrings(x)
                         ' ReadString reads the one-byte prefix and then all tLen stored
                         ' characters, padding included, so the next field starts in the right
                         ' place; the nulls are removed afterwards.
@@ -457,9 +450,7 @@ Public Class KRDB
     ''' RecordCount still counts the slot until AddCurrentRecord reuses it.
     ''' </summary>
     Public Sub DeleteRecord(ByVal Record As Integer)
-        Dim RecordDeleted As Byte = 0
         Dim RecordLives As Byte = 0
-        Dim nextrecord, xx As Integer
         If Record < 1 Then Exit Sub
         If FileOpen = 0 Then Exit Sub
         RecordWrite.BaseStream.Seek((RecordLen * Record) - RecordLen, System.IO.SeekOrigin.Begin)
