@@ -212,8 +212,8 @@ Public Class FileDialog
             mFullPath = mPath & "\" & FName.Text
             If System.IO.File.Exists(mFullPath) Then
                 msgResult = MsgBox("That File Exists.  Do you wish to overwrite it?", MsgBoxStyle.YesNo, "File Exists")
-                ' 7 is the No result of MsgBox. Returning here keeps the dialog open.
-                If msgResult = 7 Then Exit Sub
+                ' Returning here keeps the dialog open.
+                If msgResult = MsgBoxResult.No Then Exit Sub
             End If
         Else
             If Files.SelectedIndices.Count = 0 Then

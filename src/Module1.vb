@@ -115,8 +115,8 @@ Module Module1
     End Sub
     ''' <summary>
     ''' The layout must match the scores file: a 25-character text field (field 0) and an integer
-    ''' (field 1), so each record is 31 bytes. Mode 3 is FileMode.Open, so a missing file makes the
-    ''' result 0.
+    ''' (field 1), so each record is 31 bytes. FileMode.Open fails on a missing file, so the result
+    ''' is then 0.
     ''' </summary>
     Public Function gettopscore() As Integer
         Dim db As New KRDB
@@ -124,7 +124,7 @@ Module Module1
         db.AddStringField(25)
         db.AddIntegerField()
 
-        If db.OpenDatabase(apppath() & "scores", 3) = 0 Then Exit Function
+        If db.OpenDatabase(apppath() & "scores", IO.FileMode.Open) = 0 Then Exit Function
 
         ' A missing or deleted record 1 leaves the fields cleared, so the result is then 0.
         db.ReadRecord(1)

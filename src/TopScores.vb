@@ -117,10 +117,10 @@ Public Class TopScores
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim i As Integer
-        ' A nonzero mtplace means a qualifying score has not been saved. 6 is the Yes result.
+        ' A nonzero mtplace means a qualifying score has not been saved.
         If mtplace Then
             i = MsgBox("You have not saved you score.  Are you sure you want to exit?", MsgBoxStyle.YesNo, ProgName)
-            If i <> 6 Then Exit Sub
+            If i <> MsgBoxResult.Yes Then Exit Sub
         End If
         writescores()
         Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -230,7 +230,7 @@ Public Class TopScores
     Private Sub miclear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miclear.Click
         Dim i As Integer
         i = MsgBox("YAre you sure you want to clear all the scores?", MsgBoxStyle.YesNo, ProgName)
-        If i <> 6 Then Exit Sub
+        If i <> MsgBoxResult.Yes Then Exit Sub
         For i = 1 To 10
             names(i) = ""
             scorevalues(i) = 0
@@ -246,7 +246,7 @@ Public Class TopScores
         Dim i As Integer
         If mtplace Then
             i = MsgBox("You have not saved you score.  Are you sure you want to exit?", MsgBoxStyle.YesNo, ProgName)
-            If i <> 6 Then Exit Sub
+            If i <> MsgBoxResult.Yes Then Exit Sub
         End If
         writescores()
         Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -364,7 +364,7 @@ tryxy:
     Public Sub loadgame(ByVal tfil As String)
         Dim db As New KRDB
         db.AddIntegerField()
-        If db.OpenDatabase(tfil, 3) = 0 Then
+        If db.OpenDatabase(tfil, IO.FileMode.Open) = 0 Then
             MsgBox("Save Game not Found", 0, ProgName)
             Exit Sub
         End If
@@ -457,7 +457,7 @@ tryxy:
     Public Sub savegame(ByVal tfil As String)
         Dim db As New KRDB
         db.AddIntegerField()
-        If db.OpenDatabase(tfil, 2) = 0 Then Exit Sub
+        If db.OpenDatabase(tfil, IO.FileMode.Create) = 0 Then Exit Sub
         Dim x, y, c As Integer
         c = 1
         For Each tn As Integer In New Integer() {gridsz, gridct, GameLevel, score, totalclicks, tilesleft, useboarders}
@@ -486,7 +486,7 @@ tryxy:
         Dim db As New KRDB
         db.AddStringField(40)
         ' With no saved choice, the default picture is stored and used.
-        If db.OpenDatabase(apppath() + "LastPuzzle", 3) = 0 Then
+        If db.OpenDatabase(apppath() + "LastPuzzle", IO.FileMode.Open) = 0 Then
             savelastfile("Statue1.jpg")
             Return "Statue1.jpg"
         End If
@@ -501,7 +501,7 @@ tryxy:
     Public Sub savelastfile(ByVal tname As String)
         Dim db As New KRDB
         db.AddStringField(40)
-        If db.OpenDatabase(apppath() + "LastPuzzle", 4) = 0 Then Exit Sub
+        If db.OpenDatabase(apppath() + "LastPuzzle", IO.FileMode.OpenOrCreate) = 0 Then Exit Sub
         db.StrField(0) = tname
         db.WriteCurrentRecord(1)
         db.CloseDatabase()

@@ -44,8 +44,8 @@ Public Class KRDBTests
         db.CloseDatabase()
 
         ' Append mode cannot be read, so it fails and leaves the file free to open again.
-        Assert.Equal(0, db.OpenDatabase(f, 6))
-        Assert.Equal(1, db.OpenDatabase(f, 3))
+        Assert.Equal(0, db.OpenDatabase(f, FileMode.Append))
+        Assert.Equal(1, db.OpenDatabase(f, FileMode.Open))
         db.CloseDatabase()
         File.Delete(f)
     End Sub
