@@ -222,7 +222,7 @@ Public Class MainForm
             Exit Sub
         End If
         dopeek()
-        ' A peek costs three tile scores, for example 30 points when tilescore is 10. It only
+        ' A peek costs three tile scores, for example 300 points when tilescore is 100. It only
         ' happens once a game has started.
         score = score - (tilescore * 3)
     End Sub

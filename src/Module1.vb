@@ -80,11 +80,11 @@ Module Module1
     ''' tfile is relative to the program folder. SND_FILENAME Or SND_ASYNC is &amp;H20001.
     ''' </summary>
     Public Sub playsound(ByVal tfile As String)
-        ' Specify As much path As required here.
+        ' Specify as much path as required here.
         Dim SoundName As String = apppath() & tfile
 
-        ' This call specifies Of the the filename To be played As the first parameter.
-        ' .. the second parameter specifies a module Or Instance handle.... Null here
+        ' This call specifies the filename to be played as the first parameter.
+        ' .. the second parameter specifies a module or instance handle.... Null here
         ' .. since specific instance handles are required to load only resources.
         ' .. the third parameter specifies various options to control playback.
         ' In this case the asynchronous flag lets the call return while the sound is still playing.
