@@ -450,11 +450,11 @@ Public Class KRDB
     ''' RecordCount still counts the slot until AddCurrentRecord reuses it.
     ''' </summary>
     Public Sub DeleteRecord(ByVal Record As Integer)
-        Dim RecordLives As Byte = 0
+        Dim RecordDeleted As Byte = 0
         If Record < 1 Then Exit Sub
         If FileOpen = 0 Then Exit Sub
         RecordWrite.BaseStream.Seek((RecordLen * Record) - RecordLen, System.IO.SeekOrigin.Begin)
-        RecordWrite.Write(RecordLives)              ' delete byte always 0 for deleted record
+        RecordWrite.Write(RecordDeleted)            ' delete byte always 0 for deleted record
     End Sub
     ''' <summary>
     ''' Deleted slots are counted too.
